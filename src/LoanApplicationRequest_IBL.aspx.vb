@@ -7,7 +7,7 @@ Imports System.ServiceModel
 Imports Pelravia.UserControls
 Imports Pelravia.Bank
 
-Partial Class LoanApplicationRequest_IBL
+Partial Public Class LoanApplicationRequest_IBL
     Inherits System.Web.UI.Page
 
     Protected WithEvents uxMessageInfo As Global.System.Web.UI.WebControls.Label

@@ -8,6 +8,7 @@ Namespace ASP
 <System.Runtime.CompilerServices.CompilerGlobalScope()>
 Public Class loanapplicationrequest_ibl_aspx
     Inherits Global.LoanApplicationRequest_IBL
+    Implements System.Web.SessionState.IRequiresSessionState
 
     Private Shared __initialized As Boolean
 
