@@ -136,7 +136,6 @@ Public Class LoanApplicationRequestTests
         Assert.Equal({"Invalid Application Id"}, page.Alerts())
 
         Submit(page, "11", "700", "3")
-
         Dim requestId = page.RequestIdShown()
         Find(page, "Delete An Application", requestId)
         page.Click("uxDelete")
@@ -177,7 +176,6 @@ Public Class LoanApplicationRequestTests
         Assert.Equal({" Please Enter Request Id"}, page.Alerts())
 
         Submit(page, "13", "800", "6")
-
         requestId = page.RequestIdShown()
         Find(page, "Delete An Application", requestId)
         Dim otherSession = Browser.SignIn()
