@@ -270,6 +270,7 @@ Partial Public Class LoanApplicationRequest_IBL
 
             RequestClient = New Proxy.RequestClient()
             ReturnValue = RequestClient.UpdateLoanRequest(userID, uxtxtRequestID.Text, uxLoanType.SelectedValue, uxLoanAmount.Text, uxPeriod.Text, CDate(uxExpiryDate.Text))
+            RequestClient.Close()
             If ReturnValue > 0 Then
                 MessageBox.Show("Application Updated Successfully")
             Else
@@ -353,6 +354,7 @@ Partial Public Class LoanApplicationRequest_IBL
                 uxUpdate.Enabled = False
                 uxDelete.Enabled = False
             End If
+            RequestClient.Close()
         Catch ex As Exception
             MessageBox.Show(ex.Message)
 
@@ -371,6 +373,7 @@ Partial Public Class LoanApplicationRequest_IBL
             RequestClient = New Proxy.RequestClient()
 
             ReturnValue = RequestClient.DeleteLoanApplication(Convert.ToInt32(uxtxtRequestID.Text))
+            RequestClient.Close()
             If ReturnValue > 0 Then
                 MessageBox.Show("Record deleted successfully.")
                 Clear()
