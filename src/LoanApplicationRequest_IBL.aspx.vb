@@ -99,7 +99,7 @@ Partial Public Class LoanApplicationRequest_IBL
             MessageBox.Show(" Loan Amount should be greater than or equal to 1.00")
             IfIsValid = False
             Return IfIsValid
-        ElseIf uxPeriod.Text <= 0 Then
+        ElseIf Val(uxPeriod.Text) <= 0 Then
             MessageBox.Show(" Period should be greater than zero")
             IfIsValid = False
             Return IfIsValid
