@@ -311,7 +311,7 @@ Partial Public Class LoanApplicationRequest_IBL
             RequestClient = New Proxy.RequestClient()
 
 
-            ds = RequestClient.GetLoanAppDetails(uxtxtRequestID.Text, Convert.ToInt32(userID))
+            ds = RequestClient.GetLoanAppDetails(uxtxtRequestID.Text, userID)
 
             If ds.Rows.Count > 0 Then
                 If ds.Rows(0).Item(0).ToString() <> "" Then
@@ -325,7 +325,7 @@ Partial Public Class LoanApplicationRequest_IBL
                     uxDelete.Enabled = True
                 Else
 
-                    Dim info As String = RequestClient.GetLoanAppStatus(uxtxtRequestID.Text, Convert.ToInt32(userID))
+                    Dim info As String = RequestClient.GetLoanAppStatus(uxtxtRequestID.Text, userID)
                     If Not String.IsNullOrEmpty(info) Then
                         If Session("status") = "Modified" Then
                             MessageBox.Show(String.Format(info & ", You can not Modified"))
@@ -341,7 +341,7 @@ Partial Public Class LoanApplicationRequest_IBL
                 End If
             Else
 
-                Dim info As String = RequestClient.GetLoanAppStatus(uxtxtRequestID.Text, Convert.ToInt32(userID))
+                Dim info As String = RequestClient.GetLoanAppStatus(uxtxtRequestID.Text, userID)
                 If Not String.IsNullOrEmpty(info) Then
                     If Session("status") = "Modified" Then
                         MessageBox.Show(String.Format(info & ", You can not Modified"))
