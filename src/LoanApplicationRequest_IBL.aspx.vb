@@ -53,11 +53,11 @@ Partial Public Class LoanApplicationRequest_IBL
 
     Private Sub PopulateLoanType()
         Try
-            Dim loanType As DataSet
+            Dim loanTypes As DataSet
             Dim requestClient As Proxy.RequestClient = New Proxy.RequestClient()
-            loanType = requestClient.GetLoanType_IBL()
+            loanTypes = requestClient.GetLoanType_IBL()
             requestClient.Close()
-            uxLoanType.DataSource = loanType
+            uxLoanType.DataSource = loanTypes
             uxLoanType.DataTextField = "HeadName"
             uxLoanType.DataValueField = "AccountHeadId"
             uxLoanType.DataBind()
@@ -68,55 +68,55 @@ Partial Public Class LoanApplicationRequest_IBL
     End Sub
 
     Private Function ValidateLoanDetails() As Boolean
-        Dim IfIsValid As Boolean = True
+        Dim isValid As Boolean = True
         If uxdpWhatdouwanttodo.SelectedIndex = 0 Then
             MessageBox.Show("Select What do you want to do")
-            IfIsValid = False
-            Return IfIsValid
+            isValid = False
+            Return isValid
         End If
 
         If uxLoanType.SelectedIndex = 0 Then
             MessageBox.Show("Select Loan Type")
-            IfIsValid = False
-            Return IfIsValid
+            isValid = False
+            Return isValid
         End If
 
         If (uxLoanAmount.Text = String.Empty) Then
             MessageBox.Show("Enter Loan  Amount ")
-            IfIsValid = False
-            Return IfIsValid
+            isValid = False
+            Return isValid
         End If
 
         If (uxPeriod.Text = String.Empty) Then
             MessageBox.Show(" Enter Period ")
-            IfIsValid = False
-            Return IfIsValid
+            isValid = False
+            Return isValid
         ElseIf (uxLoanAmount.Text = ".") Then
             MessageBox.Show(" Loan Amount should be greater than 0.0")
-            IfIsValid = False
-            Return IfIsValid
+            isValid = False
+            Return isValid
         ElseIf Val(uxLoanAmount.Text) < 1 Then
             MessageBox.Show(" Loan Amount should be greater than or equal to 1.00")
-            IfIsValid = False
-            Return IfIsValid
+            isValid = False
+            Return isValid
         ElseIf Val(uxPeriod.Text) <= 0 Then
             MessageBox.Show(" Period should be greater than zero")
-            IfIsValid = False
-            Return IfIsValid
+            isValid = False
+            Return isValid
         End If
-        Return IfIsValid
+        Return isValid
     End Function
 
     Protected Sub uxSave_Click(ByVal sender As Object, ByVal e As EventArgs) Handles uxSave.Click
         Try
 
-            Dim accountIdText, customerID As String
-            Dim cusID, returnValue, AccountID As Integer
+            Dim accountIdText, customerIdText As String
+            Dim customerId, returnValue, AccountID As Integer
             If Not ValidateLoanDetails() Then
                 Exit Sub
             End If
-            customerID = Session("HelpDesk_CustomerId").ToString()
-            cusID = Convert.ToInt32(customerID)
+            customerIdText = Session("HelpDesk_CustomerId").ToString()
+            customerId = Convert.ToInt32(customerIdText)
 
             Dim userIdText As String = SessionHelper.User.UserId
             Dim userID As Integer = Convert.ToInt32(userIdText)
@@ -256,13 +256,13 @@ Partial Public Class LoanApplicationRequest_IBL
 
             Dim RequestClient As Proxy.RequestClient
 
-            Dim accountId As String
-            Dim CId As Integer
+            Dim customerIdText As String
+            Dim customerId As Integer
 
             Dim userIdText As String = SessionHelper.User.UserId
             Dim userID As Integer = Convert.ToInt32(userIdText)
-            accountId = Session("HelpDesk_CustomerId").ToString()
-            CId = Convert.ToInt32(accountId)
+            customerIdText = Session("HelpDesk_CustomerId").ToString()
+            customerId = Convert.ToInt32(customerIdText)
 
             If Not ValidateLoanDetails() Then
                 Exit Sub
@@ -289,8 +289,8 @@ Partial Public Class LoanApplicationRequest_IBL
     Protected Sub uxGo_Click(ByVal sender As Object, ByVal e As EventArgs) Handles uxGo.Click
         Try
 
-            Dim accountId As String
-            Dim CId As Integer
+            Dim customerIdText As String
+            Dim customerId As Integer
             MessageBox.Show("")
             Clear1()
             If uxdpWhatdouwanttodo.SelectedIndex = 0 Then
@@ -301,26 +301,26 @@ Partial Public Class LoanApplicationRequest_IBL
                 MessageBox.Show("Enter Application Id")
                 Exit Sub
             End If
-            accountId = Session("HelpDesk_CustomerId").ToString()
-            CId = Convert.ToInt32(accountId)
+            customerIdText = Session("HelpDesk_CustomerId").ToString()
+            customerId = Convert.ToInt32(customerIdText)
             Dim userIdText As String = SessionHelper.User.UserId
             Dim userID As Integer = Convert.ToInt32(userIdText)
 
-            Dim ds As DataTable
+            Dim loanDetails As DataTable
             Dim RequestClient As Proxy.RequestClient
             RequestClient = New Proxy.RequestClient()
 
 
-            ds = RequestClient.GetLoanAppDetails(uxtxtRequestID.Text, userID)
+            loanDetails = RequestClient.GetLoanAppDetails(uxtxtRequestID.Text, userID)
 
-            If ds.Rows.Count > 0 Then
-                If ds.Rows(0).Item(0).ToString() <> "" Then
-                    Dim returnAcc As String = ds.Rows(0).Item("LoanAmount").ToString()
-                    uxLoanAmount.Text = Math.Round(Convert.ToDouble(returnAcc), 2)
+            If loanDetails.Rows.Count > 0 Then
+                If loanDetails.Rows(0).Item(0).ToString() <> "" Then
+                    Dim loanAmountText As String = loanDetails.Rows(0).Item("LoanAmount").ToString()
+                    uxLoanAmount.Text = Math.Round(Convert.ToDouble(loanAmountText), 2)
 
-                    uxPeriod.Text = ds.Rows(0).Item("PeriodInMonths").ToString()
-                    uxExpiryDate.Text = ds.Rows(0).Item("ExpiryDate").ToString()
-                    uxLoanType.SelectedValue = Integer.Parse(ds.Rows(0).Item("LoanHeadId").ToString())
+                    uxPeriod.Text = loanDetails.Rows(0).Item("PeriodInMonths").ToString()
+                    uxExpiryDate.Text = loanDetails.Rows(0).Item("ExpiryDate").ToString()
+                    uxLoanType.SelectedValue = Integer.Parse(loanDetails.Rows(0).Item("LoanHeadId").ToString())
                     uxUpdate.Enabled = True
                     uxDelete.Enabled = True
                 Else
