@@ -236,7 +236,7 @@ Partial Public Class LoanApplicationRequest_IBL
         End Try
     End Sub
 
-    Private Sub Clear1()
+    Private Sub ClearLoanDetails()
         Try
             uxLoanType.SelectedIndex = 0
             uxLoanAmount.Text = ""
@@ -292,7 +292,7 @@ Partial Public Class LoanApplicationRequest_IBL
             Dim customerIdText As String
             Dim customerId As Integer
             MessageBox.Show("")
-            Clear1()
+            ClearLoanDetails()
             If uxdpWhatdouwanttodo.SelectedIndex = 0 Then
                 MessageBox.Show("Select What do you want to do?")
                 Exit Sub
